@@ -120,9 +120,9 @@ Public Class frmWOWBike
 
         If EbookFiles.Length >= 0 Then
             For i As Integer = 0 To EbookFiles.Length - 1
-                ' Keeps the text after the last backslash. For example,
+                ' Keeps the file name without its folder. For example,
                 ' "...\ebooks\de\Handbuch.pdf" gives "Handbuch.pdf".
-                FileName1 = EbookFiles(i).ToString.Split("\")(EbookFiles(i).ToString.Split("\").Length - 1)
+                FileName1 = GetFileName(EbookFiles(i).ToString)
                 ' "Handbuch.pdf" becomes the shortcut name "Handbuch". The match is
                 ' case-sensitive, so "Guide.PDF" keeps its extension.
                 FileName2 = FileName1.Replace(".pdf", "")
@@ -141,6 +141,36 @@ Public Class frmWOWBike
 
     Private Sub Shortcut()
 
+    End Sub
+
+    ''' <summary>
+    ''' Returns the operating system's full name, e.g. "Microsoft Windows 7 Professional".
+    ''' </summary>
+    Private Function GetWinVersion() As String
+        Return My.Computer.Info.OSFullName
+    End Function
+
+    ''' <summary>
+    ''' Copies the folder with all its subfolders and files.
+    ''' </summary>
+    Private Sub CopyFolder(ByVal sSource As String, ByVal sDestination As String, ByVal bOverwrite As Boolean)
+        My.Computer.FileSystem.CopyDirectory(sSource, sDestination, bOverwrite)
+    End Sub
+
+    ''' <summary>
+    ''' Makes the shortcut sFolder\sName.lnk through Windows Script Host.
+    ''' </summary>
+    Private Sub CreateShortCut(ByVal sFolder As String, ByVal sTargetPath As String, ByVal sWorkingDirectory As String, ByVal sArguments As String, ByVal sHotkey As String, ByVal sName As String, ByVal sIconLocation As String, ByVal sDescription As String)
+        Dim oShell As Object = CreateObject("WScript.Shell")
+        Dim oLink As Object = oShell.CreateShortcut(sFolder & "\" & sName & ".lnk")
+
+        oLink.TargetPath = sTargetPath
+        oLink.WorkingDirectory = sWorkingDirectory
+        oLink.Arguments = sArguments
+        oLink.Hotkey = sHotkey
+        oLink.IconLocation = sIconLocation
+        oLink.Description = sDescription
+        oLink.Save()
     End Sub
 
     ''' <summary>
