@@ -33,6 +33,7 @@ Public Class frmWOWBike
 
         Dim FileName1, FileName2 As String
         Dim EbookFiles() As String
+        Dim DatenKopiert As Boolean = False
 
         '----- set Cursor -----
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
@@ -76,24 +77,30 @@ Public Class frmWOWBike
         End Select
 
         '----- Pfad erstellen -----
-        If Not Directory.Exists(myinstallpath) Then
-            System.IO.Directory.CreateDirectory(myinstallpath)
-        Else
-            ' Removes the whole previous install folder and its contents, so a reinstall starts
-            ' empty. This must stay after the running-process check, since the running portal
-            ' would hold its files open.
-            System.IO.Directory.Delete(myinstallpath, True)
-            System.IO.Directory.CreateDirectory(myinstallpath)
-        End If
+        Try
+            If Not Directory.Exists(myinstallpath) Then
+                System.IO.Directory.CreateDirectory(myinstallpath)
+            Else
+                ' Removes the whole previous install folder and its contents, so a reinstall starts
+                ' empty. This must stay after the running-process check, since the running portal
+                ' would hold its files open.
+                System.IO.Directory.Delete(myinstallpath, True)
+                System.IO.Directory.CreateDirectory(myinstallpath)
+            End If
 
         '----- Dateien WOW!-Portal programm und Daten kopieren-----
-        Try
             CopyFolder(Application.StartupPath & "\" & "bin", myinstallpath, True)
-            ' Only the copy and the desktop shortcut are covered by this Try. The start-menu steps
-            ' below still run after a copy error.
+            DatenKopiert = True
+            ' The install folder, the copy and the desktop shortcut are covered by this Try. An
+            ' error before the copy ends stops the install, so no start-menu entries point at
+            ' missing files; after a desktop shortcut error the start-menu steps below still run.
             CreateShortCut(sDesktop, myinstallpath & "\" & "wowPortal.exe", myinstallpath, "", "", "WOW!-iQ4Bike", myinstallpath & "\" & "bike.ico", "")
         Catch ex As Exception
             MsgBox("Fehler beim kopieren der Daten aufgetreten!" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "Fehler aufgetreten")
+            If Not DatenKopiert Then
+                Me.Cursor = System.Windows.Forms.Cursors.Default
+                Exit Sub
+            End If
         End Try
 
         '----- Startmenüeinträge anlegen -----

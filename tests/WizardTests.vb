@@ -26,7 +26,7 @@ Public Class WizardTests
     Public Sub Dispose() Implements IDisposable.Dispose
         form.Dispose()
         Directory.Delete(tempRoot, True)
-        Directory.Delete(sampleBin, True)
+        If Directory.Exists(sampleBin) Then Directory.Delete(sampleBin, True)
     End Sub
 
     Private Shared Sub ClickFlag(ByVal flag As PictureBox)
@@ -35,6 +35,26 @@ Public Class WizardTests
 
     Private Shared Function LinkLines(ByVal folder As String, ByVal name As String) As String()
         Return File.ReadAllLines(Path.Combine(folder, name & ".lnk"))
+    End Function
+
+    ' Clicks Install while a Timer closes each message box that it opens; returns the last message's text.
+    Private Function ClickInstallAndCloseMessage() As String
+        Dim shown As String = Nothing
+        Dim closer As New Timer() With {.Interval = 200}
+        AddHandler closer.Tick, Sub()
+                                    For Each open As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot form).ToArray()
+                                        ' Mono's message box keeps its text in this field.
+                                        shown = CStr(open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(open))
+                                        open.Close()
+                                    Next
+                                End Sub
+        Try
+            closer.Start()
+            form.btninstall.PerformClick()
+        Finally
+            closer.Dispose()
+        End Try
+        Return shown
     End Function
 
     <Fact>
@@ -120,20 +140,10 @@ Public Class WizardTests
         Directory.CreateDirectory(installPath)
         File.WriteAllText(Path.Combine(installPath, "old.txt"), "earlier install")
         ClickFlag(form.pcbfr)
-        Dim shown As String = Nothing
-        Dim closer As New Timer() With {.Interval = 200}
-        AddHandler closer.Tick, Sub()
-                                    For Each open As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot form).ToArray()
-                                        ' Mono's message box keeps its text in this field.
-                                        shown = CStr(open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(open))
-                                        open.Close()
-                                    Next
-                                End Sub
+        Dim shown As String
         Try
-            closer.Start()
-            form.btninstall.PerformClick()
+            shown = ClickInstallAndCloseMessage()
         Finally
-            closer.Dispose()
             running.Kill()
         End Try
 
@@ -142,6 +152,33 @@ Public Class WizardTests
         Assert.Empty(Directory.GetFileSystemEntries(form.sDesktop))
         Assert.Empty(Directory.GetFileSystemEntries(form.sStartmenue))
         Assert.True(form.btninstall.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub InstallStopsWhenTheInstallFolderOrTheCopyFails()
+        ClickFlag(form.pcbde)
+        ' First a file stands where the install folder goes, then the bin folder beside the exe is missing.
+        For Each breakInstall As Action In {Sub() File.WriteAllText(installPath, "not a folder"),
+                                            Sub()
+                                                File.Delete(installPath)
+                                                Directory.Delete(sampleBin, True)
+                                            End Sub}
+            breakInstall()
+            Assert.StartsWith("Fehler beim kopieren der Daten aufgetreten!", ClickInstallAndCloseMessage())
+            Assert.Empty(Directory.GetFileSystemEntries(form.sDesktop))
+            Assert.Empty(Directory.GetFileSystemEntries(form.sStartmenue))
+            Assert.Equal(Cursors.Default, form.Cursor)
+            Assert.True(form.btninstall.Visible)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub InstallGoesOnWhenOnlyTheDesktopShortcutFails()
+        form.sDesktop = Path.Combine(tempRoot, "NoDesktop")
+        ClickFlag(form.pcbde)
+        Assert.StartsWith("Fehler beim kopieren der Daten aufgetreten!", ClickInstallAndCloseMessage())
+        Assert.True(File.Exists(Path.Combine(form.sStartmenue, "WOW!-iQ4Bike", "Books", "Handbuch.lnk")))
+        Assert.True(form.btnbeenden.Visible)
     End Sub
 
     <Fact>
