@@ -129,7 +129,7 @@ Public Class frmWOWBike
             For i As Integer = 0 To EbookFiles.Length - 1
                 ' Keeps the file name without its folder. For example,
                 ' "...\ebooks\de\Handbuch.pdf" gives "Handbuch.pdf".
-                FileName1 = GetFileName(EbookFiles(i).ToString)
+                FileName1 = GetFileName(EbookFiles(i))
                 ' "Handbuch.pdf" becomes the shortcut name "Handbuch". The match is
                 ' case-sensitive, so "Guide.PDF" keeps its extension.
                 FileName2 = FileName1.Replace(".pdf", "")
@@ -186,7 +186,6 @@ Public Class frmWOWBike
     ''' </summary>
     Private Sub installProgs(ByVal FileName As String, ByVal Arguments As String)
         Dim Proc As New Process
-        Dim CR As String = CStr(38)
 
 
         Try
